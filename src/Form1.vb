@@ -1,0 +1,202 @@
+Public Class Form1
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+
+    End Sub
+
+    ''' <summary>
+    ''' This holds the result of the last key check. The TextChanged handlers restore the saved text
+    ''' while it is False.
+    ''' </summary>
+    Dim ret As Boolean = True
+    ''' <summary>
+    ''' These are snapshots of both fields, taken when a non-digit key is rejected.
+    ''' </summary>
+    Dim textval1, textval2 As Object
+    Private Sub Label2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label2.Click
+
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If TextBox1.Text = "" Or TextBox2.Text = "" Then
+            MsgBox("All fields must be filled", 16)
+        ElseIf TextBox2.Text - TextBox1.Text < 0 Then
+            MsgBox("The value in end frame must be greater than value in start frame", 16)
+            Exit Sub
+        ElseIf TextBox1.Text = TextBox2.Text Then
+            MsgBox("value in both fields can not be same", 16)
+        Else
+            Dim Form1 As New main
+            If TextBox2.Text > Form1.TextBox4.Text Then
+                MsgBox("Error !! The length entered exceeds maximum file length", 16)
+            Else
+                Dim sh As Double
+                sh = TextBox2.Text - TextBox1.Text
+
+                Dim dummy As Object
+
+                Dim chcf As New IO.FileStream(TextBox3.Text, IO.FileMode.Open, IO.FileAccess.Read)
+
+                ' The upper bound is inclusive, so sh = 50 gives a 51-byte array.
+                Dim filestorage(0 To sh) As Byte
+
+                chcf.Seek(TextBox1.Text, IO.SeekOrigin.Current)
+                chcf.Read(filestorage, 0, sh)
+
+                Try
+
+                    sfd.Filter = "video Files (*." + TextBox7.Text + ")|*." + TextBox7.Text
+                    sfd.ShowDialog()
+
+
+                    If sfd.FileName = "" Then
+                        Exit Sub
+                    End If
+
+                    Dim changebuffer(0 To 2048) As Byte
+                    Dim singlebyte(0 To 1) As Byte
+                    Dim ctr As Double = 0
+                    Dim filenamearr() As String
+                    filenamearr = Split(sfd.FileName, "\", -1, CompareMethod.Text)
+                    Dim filen As Integer = filenamearr.Length
+
+                    Dim prog As New progress
+                    prog.ProgressBar1.Minimum = 0
+                    prog.ProgressBar1.Maximum = sh
+                    prog.Label2.Text = sh
+                    prog.Show()
+                    ' Below limit the copy moves 2048-byte blocks, and from there on one byte at a
+                    ' time. For example, sh = 10000 gives limit 7000, so block copying stops
+                    ' before sh is reached.
+                    Dim limit As Object = sh - 3000
+                    Dim cif As New IO.FileStream(filenamearr(filen - 1), IO.FileMode.Create, IO.FileAccess.Write)
+                    If TextBox7.Text = "dat" Or TextBox7.Text = "DAT" Then
+                        Dim EV As New IO.FileStream(TextBox3.Text, IO.FileMode.Open, IO.FileAccess.Read)
+                        EV.Seek(0, IO.SeekOrigin.Begin)
+                        EV.Read(filestorage, 0, 50)
+                        cif.Write(changebuffer, 0, 50)
+                    End If
+                    ' dummy starts as Nothing, which the late-bound comparison treats as zero. It
+                    ' counts the bytes written, and the loop runs through offset sh inclusive.
+                    While dummy <= sh
+                        ' DoEvents lets the progress window repaint during the copy, and it also
+                        ' lets this form's buttons respond while the loop runs.
+                        System.Windows.Forms.Application.DoEvents()
+                        If dummy < limit Then
+                            chcf.Read(changebuffer, ctr, ctr + 2048)
+                            cif.Write(changebuffer, ctr, 2048)
+                            prog.Label1.Text = dummy
+                            ' The Value stays within Maximum because dummy is at most sh here and
+                            ' only grows after this line.
+                            prog.ProgressBar1.Value = dummy
+                            dummy = dummy + 2048
+                        Else
+                            chcf.Read(singlebyte, ctr, ctr + 1)
+                            cif.Write(singlebyte, ctr, 1)
+                            prog.Label1.Text = dummy
+                            prog.ProgressBar1.Value = dummy
+                            dummy = dummy + 1
+                        End If
+                    End While
+                    cif.Close()
+                    chcf.Close()
+                    MsgBox("Clipped video file saved successfully.", 64)
+                    prog.Hide()
+
+                Catch ex As Exception
+                    MsgBox("Error !! Could not clip the video file", 16)
+                End Try
+            End If
+        End If
+    End Sub
+
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+    End Sub
+
+    ''' <summary>
+    ''' Setting Handled to False lets the key through. Rejection happens in TextChanged, which puts
+    ''' back textval1.
+    ''' </summary>
+    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
+        ret = True
+        ret = NumbersOnly(e.KeyChar)
+        If ret = False Then
+            e.Handled = False
+        End If
+    End Sub
+    ''' <summary>
+    ''' This returns True for "0" to "9". Otherwise it warns and snapshots both fields before the
+    ''' key reaches them.
+    ''' </summary>
+    Private Function NumbersOnly(ByVal pstrChar As Object) As Boolean
+        If ((pstrChar >= "0") And (pstrChar <= "9")) Then
+            Return True
+        Else
+            MsgBox("Only number is allowed", 16)
+            textval1 = TextBox1.Text
+            textval2 = TextBox2.Text
+            Return False
+        End If
+    End Function
+
+    Private Sub TextBox1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyUp
+
+    End Sub
+
+    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
+        If ret = False Then
+            TextBox1.Text = textval1
+            TextBox1.Focus()
+        End If
+    End Sub
+
+    Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox2.KeyPress
+        ret = True
+        ret = NumbersOnly(e.KeyChar)
+        If ret = False Then
+            e.Handled = False
+        End If
+    End Sub
+
+    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox2.TextChanged
+        If ret = False Then
+            TextBox2.Text = textval2
+            TextBox2.Focus()
+        End If
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        If TextBox1.Text = "" Or TextBox2.Text = "" Then
+            MsgBox("All fields must be filled", 16)
+        ElseIf TextBox2.Text - TextBox1.Text < 0 Then
+            MsgBox("The value in end frame must be greater than value in start frame", 16)
+            Exit Sub
+        ElseIf TextBox1.Text = TextBox2.Text Then
+            MsgBox("value in both fields can not be same", 16)
+        Else
+
+            Dim Form1 As New main
+            If TextBox2.Text > Form1.TextBox4.Text Then
+                MsgBox("Error !! The length entered exceeds maximum file length", 16)
+            Else
+                mp1.FileName = TextBox6.Text
+                If mp1.PlayState = MediaPlayer.MPPlayStateConstants.mpPlaying Then mp1.Stop()
+                ' TextBox4 divided by TextBox5 converts the position. With 1000000 / 500 = 2000, a
+                ' start of 100000 gives 50, so the selection starts at 53.
+                mp1.SelectionStart = 3 + Val(TextBox1.Text / (TextBox4.Text / TextBox5.Text))
+                mp1.SelectionEnd = 3.4 + Val(TextBox2.Text / (TextBox4.Text / TextBox5.Text))
+                mp1.Play()
+            End If
+        End If
+
+    End Sub
+
+
+End Class
