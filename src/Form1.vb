@@ -32,8 +32,8 @@ Public Class Form1
         ElseIf TextBox1.Text = TextBox2.Text Then
             MsgBox("value in both fields can not be same", 16)
         Else
-            Dim Form1 As New main
-            If TextBox2.Text > Form1.TextBox4.Text Then
+            Dim Form1 As main = main
+            If Val(TextBox2.Text) > Val(Form1.TextBox4.Text) Then
                 MsgBox("Error !! The length entered exceeds maximum file length", 16)
             Else
                 Dim sh As Double
@@ -47,11 +47,11 @@ Public Class Form1
                 Dim filestorage(0 To sh) As Byte
 
                 chcf.Seek(TextBox1.Text, IO.SeekOrigin.Current)
-                chcf.Read(filestorage, 0, sh)
 
                 Try
 
                     sfd.Filter = "video Files (*." + TextBox7.Text + ")|*." + TextBox7.Text
+                    sfd.FileName = ""
                     sfd.ShowDialog()
 
 
@@ -80,7 +80,7 @@ Public Class Form1
                         Dim EV As New IO.FileStream(TextBox3.Text, IO.FileMode.Open, IO.FileAccess.Read)
                         EV.Seek(0, IO.SeekOrigin.Begin)
                         EV.Read(filestorage, 0, 50)
-                        cif.Write(changebuffer, 0, 50)
+                        cif.Write(filestorage, 0, 50)
                     End If
                     ' dummy starts as Nothing, which the late-bound comparison treats as zero. It
                     ' counts the bytes written, and the loop runs through offset sh inclusive.
@@ -182,8 +182,8 @@ Public Class Form1
             MsgBox("value in both fields can not be same", 16)
         Else
 
-            Dim Form1 As New main
-            If TextBox2.Text > Form1.TextBox4.Text Then
+            Dim Form1 As main = main
+            If Val(TextBox2.Text) > Val(Form1.TextBox4.Text) Then
                 MsgBox("Error !! The length entered exceeds maximum file length", 16)
             Else
                 mp1.FileName = TextBox6.Text
