@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 Public Class KeyPressTests
 
     ''' <summary>Hands the field the character message that a typed key brings.</summary>

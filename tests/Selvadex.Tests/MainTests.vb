@@ -4,7 +4,7 @@ Public Class MainTests
     ''' Writes an MPEG-1 program stream of the given length in seconds: a pack whose clock starts at 0
     ''' with one MPEG audio frame, and a last pack whose clock stands at the end.
     ''' </summary>
-    Friend Shared Function WriteVideo(ByVal seconds As Integer) As String
+    Private Shared Function WriteVideo(ByVal seconds As Integer) As String
         Dim path As String = IO.Path.GetTempFileName() & ".mpg"
         Dim audio As New List(Of Byte)({0, 0, 1, &HC0, 0, 150, &HF})
         audio.AddRange({&HFF, &HFD, &H80, &HC4})

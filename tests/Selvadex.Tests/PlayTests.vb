@@ -1,5 +1,3 @@
-Imports MediaPlayer
-
 Public Class PlayTests
 
     Private Function Clip(ByVal start As String, ByVal [end] As String) As Form1
