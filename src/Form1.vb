@@ -132,11 +132,11 @@ Public Class Form1
         End If
     End Sub
     ''' <summary>
-    ''' This returns True for "0" to "9". Otherwise it warns and snapshots both fields before the
-    ''' key reaches them.
+    ''' This returns True for "0" to "9" and backspace. Otherwise it warns and snapshots both fields
+    ''' before the key reaches them.
     ''' </summary>
     Private Function NumbersOnly(ByVal pstrChar As Object) As Boolean
-        If ((pstrChar >= "0") And (pstrChar <= "9")) Then
+        If ((pstrChar >= "0") And (pstrChar <= "9")) Or pstrChar = vbBack Then
             Return True
         Else
             MsgBox("Only number is allowed", 16)

@@ -13,6 +13,8 @@ Public Class KeyPressTests
         Assert.Empty(Answer(Sub() Type(window.TextBox1, "7"c)))
         Assert.Equal({"Only number is allowed"}, Answer(Sub() Type(window.TextBox1, "x"c)))
         Assert.Equal("7", window.TextBox1.Text)
+        Assert.Empty(Answer(Sub() Type(window.TextBox1, ControlChars.Back)))
+        Assert.Equal("", window.TextBox1.Text)
     End Sub
 
 End Class
