@@ -75,7 +75,7 @@ Public Class Form1
                     ' time. For example, sh = 10000 gives limit 7000, so block copying stops
                     ' before sh is reached.
                     Dim limit As Object = sh - 3000
-                    Dim cif As New IO.FileStream(filenamearr(filen - 1), IO.FileMode.Create, IO.FileAccess.Write)
+                    Dim cif As New IO.FileStream(sfd.FileName, IO.FileMode.Create, IO.FileAccess.Write)
                     If TextBox7.Text = "dat" Or TextBox7.Text = "DAT" Then
                         Dim EV As New IO.FileStream(TextBox3.Text, IO.FileMode.Open, IO.FileAccess.Read)
                         EV.Seek(0, IO.SeekOrigin.Begin)
