@@ -56,6 +56,7 @@ Public Class Form1
 
 
                     If sfd.FileName = "" Then
+                        chcf.Close()
                         Exit Sub
                     End If
 
@@ -80,6 +81,7 @@ Public Class Form1
                         Dim EV As New IO.FileStream(TextBox3.Text, IO.FileMode.Open, IO.FileAccess.Read)
                         EV.Seek(0, IO.SeekOrigin.Begin)
                         EV.Read(filestorage, 0, 50)
+                        EV.Close()
                         cif.Write(filestorage, 0, 50)
                     End If
                     ' dummy starts as Nothing, which the late-bound comparison treats as zero. It
