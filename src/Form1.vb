@@ -25,16 +25,16 @@ Public Class Form1
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If TextBox1.Text = "" Or TextBox2.Text = "" Then
-            MsgBox("All fields must be filled", 16)
+            MsgBox("All fields must be filled", MsgBoxStyle.Critical)
         ElseIf TextBox2.Text - TextBox1.Text < 0 Then
-            MsgBox("The value in end frame must be greater than value in start frame", 16)
+            MsgBox("The value in end frame must be greater than value in start frame", MsgBoxStyle.Critical)
             Exit Sub
         ElseIf TextBox1.Text = TextBox2.Text Then
-            MsgBox("value in both fields can not be same", 16)
+            MsgBox("value in both fields can not be same", MsgBoxStyle.Critical)
         Else
             Dim Form1 As main = main
             If Val(TextBox2.Text) > Val(Form1.TextBox4.Text) Then
-                MsgBox("Error !! The length entered exceeds maximum file length", 16)
+                MsgBox("Error !! The length entered exceeds maximum file length", MsgBoxStyle.Critical)
             Else
                 Dim sh As Double
                 sh = TextBox2.Text - TextBox1.Text
@@ -108,11 +108,11 @@ Public Class Form1
                     End While
                     cif.Close()
                     chcf.Close()
-                    MsgBox("Clipped video file saved successfully.", 64)
+                    MsgBox("Clipped video file saved successfully.", MsgBoxStyle.Information)
                     prog.Hide()
 
                 Catch ex As Exception
-                    MsgBox("Error !! Could not clip the video file", 16)
+                    MsgBox("Error !! Could not clip the video file", MsgBoxStyle.Critical)
                 End Try
             End If
         End If
@@ -141,7 +141,7 @@ Public Class Form1
         If ((pstrChar >= "0") And (pstrChar <= "9")) Or pstrChar = vbBack Then
             Return True
         Else
-            MsgBox("Only number is allowed", 16)
+            MsgBox("Only number is allowed", MsgBoxStyle.Critical)
             textval1 = TextBox1.Text
             textval2 = TextBox2.Text
             Return False
@@ -176,17 +176,17 @@ Public Class Form1
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         If TextBox1.Text = "" Or TextBox2.Text = "" Then
-            MsgBox("All fields must be filled", 16)
+            MsgBox("All fields must be filled", MsgBoxStyle.Critical)
         ElseIf TextBox2.Text - TextBox1.Text < 0 Then
-            MsgBox("The value in end frame must be greater than value in start frame", 16)
+            MsgBox("The value in end frame must be greater than value in start frame", MsgBoxStyle.Critical)
             Exit Sub
         ElseIf TextBox1.Text = TextBox2.Text Then
-            MsgBox("value in both fields can not be same", 16)
+            MsgBox("value in both fields can not be same", MsgBoxStyle.Critical)
         Else
 
             Dim Form1 As main = main
             If Val(TextBox2.Text) > Val(Form1.TextBox4.Text) Then
-                MsgBox("Error !! The length entered exceeds maximum file length", 16)
+                MsgBox("Error !! The length entered exceeds maximum file length", MsgBoxStyle.Critical)
             Else
                 mp1.FileName = TextBox6.Text
                 If mp1.PlayState = MediaPlayer.MPPlayStateConstants.mpPlaying Then mp1.Stop()
