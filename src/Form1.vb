@@ -32,8 +32,7 @@ Public Class Form1
         ElseIf TextBox1.Text = TextBox2.Text Then
             MsgBox("value in both fields can not be same", MsgBoxStyle.Critical)
         Else
-            Dim Form1 As main = main
-            If Val(TextBox2.Text) > Val(Form1.TextBox4.Text) Then
+            If Val(TextBox2.Text) > Val(main.TextBox4.Text) Then
                 MsgBox("Error !! The length entered exceeds maximum file length", MsgBoxStyle.Critical)
             Else
                 Dim sh As Double
@@ -63,9 +62,6 @@ Public Class Form1
                     Dim changebuffer(0 To 2048) As Byte
                     Dim singlebyte(0 To 1) As Byte
                     Dim ctr As Double = 0
-                    Dim filenamearr() As String
-                    filenamearr = Split(sfd.FileName, "\", -1, CompareMethod.Text)
-                    Dim filen As Integer = filenamearr.Length
 
                     Dim prog As New progress
                     prog.ProgressBar1.Minimum = 0
@@ -184,8 +180,7 @@ Public Class Form1
             MsgBox("value in both fields can not be same", MsgBoxStyle.Critical)
         Else
 
-            Dim Form1 As main = main
-            If Val(TextBox2.Text) > Val(Form1.TextBox4.Text) Then
+            If Val(TextBox2.Text) > Val(main.TextBox4.Text) Then
                 MsgBox("Error !! The length entered exceeds maximum file length", MsgBoxStyle.Critical)
             Else
                 mp1.FileName = TextBox6.Text
