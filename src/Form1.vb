@@ -35,17 +35,17 @@ Public Class Form1
             If Val(TextBox2.Text) > Val(main.TextBox4.Text) Then
                 MsgBox("Error !! The length entered exceeds maximum file length", MsgBoxStyle.Critical)
             Else
-                Dim sh As Double
-                sh = TextBox2.Text - TextBox1.Text
+                Dim clipLength As Double
+                clipLength = TextBox2.Text - TextBox1.Text
 
-                Dim dummy As Object
+                Dim copied As Object
 
-                Dim chcf As New IO.FileStream(TextBox3.Text, IO.FileMode.Open, IO.FileAccess.Read)
+                Dim sourceFile As New IO.FileStream(TextBox3.Text, IO.FileMode.Open, IO.FileAccess.Read)
 
-                ' The upper bound is inclusive, so sh = 50 gives a 51-byte array.
-                Dim filestorage(0 To sh) As Byte
+                ' The upper bound is inclusive, so clipLength = 50 gives a 51-byte array.
+                Dim header(0 To clipLength) As Byte
 
-                chcf.Seek(TextBox1.Text, IO.SeekOrigin.Current)
+                sourceFile.Seek(TextBox1.Text, IO.SeekOrigin.Current)
 
                 Try
 
@@ -55,7 +55,7 @@ Public Class Form1
 
 
                     If sfd.FileName = "" Then
-                        chcf.Close()
+                        sourceFile.Close()
                         Exit Sub
                     End If
 
@@ -65,45 +65,46 @@ Public Class Form1
 
                     Dim prog As New progress
                     prog.ProgressBar1.Minimum = 0
-                    prog.ProgressBar1.Maximum = sh
-                    prog.Label2.Text = sh
+                    prog.ProgressBar1.Maximum = clipLength
+                    prog.Label2.Text = clipLength
                     prog.Show()
                     ' Below limit the copy moves 2048-byte blocks, and from there on one byte at a
-                    ' time. For example, sh = 10000 gives limit 7000, so block copying stops
-                    ' before sh is reached.
-                    Dim limit As Object = sh - 3000
-                    Dim cif As New IO.FileStream(sfd.FileName, IO.FileMode.Create, IO.FileAccess.Write)
+                    ' time. For example, clipLength = 10000 gives limit 7000, so block copying
+                    ' stops before clipLength is reached.
+                    Dim limit As Object = clipLength - 3000
+                    Dim clipFile As New IO.FileStream(sfd.FileName, IO.FileMode.Create, IO.FileAccess.Write)
                     If TextBox7.Text = "dat" Or TextBox7.Text = "DAT" Then
-                        Dim EV As New IO.FileStream(TextBox3.Text, IO.FileMode.Open, IO.FileAccess.Read)
-                        EV.Seek(0, IO.SeekOrigin.Begin)
-                        EV.Read(filestorage, 0, 50)
-                        EV.Close()
-                        cif.Write(filestorage, 0, 50)
+                        Dim headerFile As New IO.FileStream(TextBox3.Text, IO.FileMode.Open, IO.FileAccess.Read)
+                        headerFile.Seek(0, IO.SeekOrigin.Begin)
+                        headerFile.Read(header, 0, 50)
+                        headerFile.Close()
+                        clipFile.Write(header, 0, 50)
                     End If
-                    ' dummy starts as Nothing, which the late-bound comparison treats as zero. It
-                    ' counts the bytes written, and the loop runs through offset sh inclusive.
-                    While dummy <= sh
+                    ' copied starts as Nothing, which the late-bound comparison treats as zero.
+                    ' It counts the bytes written, and the loop runs through offset clipLength
+                    ' inclusive.
+                    While copied <= clipLength
                         ' DoEvents lets the progress window repaint during the copy, and it also
                         ' lets this form's buttons respond while the loop runs.
                         System.Windows.Forms.Application.DoEvents()
-                        If dummy < limit Then
-                            chcf.Read(changebuffer, ctr, ctr + 2048)
-                            cif.Write(changebuffer, ctr, 2048)
-                            prog.Label1.Text = dummy
-                            ' The Value stays within Maximum because dummy is at most sh here and
-                            ' only grows after this line.
-                            prog.ProgressBar1.Value = dummy
-                            dummy = dummy + 2048
+                        If copied < limit Then
+                            sourceFile.Read(changebuffer, ctr, ctr + 2048)
+                            clipFile.Write(changebuffer, ctr, 2048)
+                            prog.Label1.Text = copied
+                            ' The Value stays within Maximum because copied is at most clipLength
+                            ' here and only grows after this line.
+                            prog.ProgressBar1.Value = copied
+                            copied = copied + 2048
                         Else
-                            chcf.Read(singlebyte, ctr, ctr + 1)
-                            cif.Write(singlebyte, ctr, 1)
-                            prog.Label1.Text = dummy
-                            prog.ProgressBar1.Value = dummy
-                            dummy = dummy + 1
+                            sourceFile.Read(singlebyte, ctr, ctr + 1)
+                            clipFile.Write(singlebyte, ctr, 1)
+                            prog.Label1.Text = copied
+                            prog.ProgressBar1.Value = copied
+                            copied = copied + 1
                         End If
                     End While
-                    cif.Close()
-                    chcf.Close()
+                    clipFile.Close()
+                    sourceFile.Close()
                     MsgBox("Clipped video file saved successfully.", MsgBoxStyle.Information)
                     prog.Hide()
 
